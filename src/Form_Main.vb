@@ -68,7 +68,7 @@ Public Class Form_Main
 
     Public Function VerifyUpdates()
         Try
-            NEWVERSIONGET = (New System.Net.WebClient).DownloadString("https://updates.example/printer/master/Client/Windows/version.ss")
+            NEWVERSIONGET = (New System.Net.WebClient).DownloadString(My.Settings.UpdateServer & "/printer/master/Client/Windows/version.ss")
             If (Val(NEWVERSIONGET) > Val(THISVERSION)) Then
                 NewVersion.Visible = True
             End If
@@ -322,6 +322,16 @@ Public Class Form_Main
         AddHandler _session.StateChanged, AddressOf session_StateChanged
         Return False
     End Function
+
+    'Only the active user's session holds the port
+    Public Sub session_StateChanged(ByVal sender As Object, ByVal e As SessionSwitchEventArgs)
+        Select Case e.Reason
+            Case SessionSwitchReason.SessionLock, SessionSwitchReason.SessionLogoff, SessionSwitchReason.ConsoleDisconnect, SessionSwitchReason.RemoteDisconnect
+                ouvir(False)
+            Case SessionSwitchReason.SessionUnlock, SessionSwitchReason.SessionLogon, SessionSwitchReason.ConsoleConnect, SessionSwitchReason.RemoteConnect
+                ouvir(True)
+        End Select
+    End Sub
 
     Public Function ouvir(ByVal opcao As Boolean)
         If (opcao = True) Then

@@ -8,7 +8,7 @@ Public Class NewVersion
         Try
             Me.Hide()
 
-            My.Computer.Network.DownloadFile("https://updates.example/client/windows/latest/updater.exe", My.Computer.FileSystem.CurrentDirectory() + "\updater.exe", "", "", False, 5000, True, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
+            My.Computer.Network.DownloadFile(My.Settings.UpdateServer & "/client/windows/latest/updater.exe", My.Computer.FileSystem.CurrentDirectory() + "\updater.exe", "", "", False, 5000, True, Microsoft.VisualBasic.FileIO.UICancelOption.DoNothing)
             Process.Start(My.Computer.FileSystem.CurrentDirectory() + "\updater.exe")
             Form_Main.Sair()
         Catch ex As Exception
