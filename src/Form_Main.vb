@@ -98,9 +98,9 @@ Public Class Form_Main
     End Sub
 
     Private Sub updatetext(ByVal TB As TextBox, ByVal txt As String)
-        If TB.InvokeRequired Then
+        If InvokeRequired Then 'TB may have no handle of its own to marshal through
             Dim x As New UpdateTextDelegate(AddressOf updatetext)
-            TB.Invoke(x, New Object() {TB, txt})
+            Invoke(x, New Object() {TB, txt})
         Else
             If txt.Split("|")(0) = "auth" Then ' processar envio de auth
 
