@@ -191,16 +191,6 @@ Public Class Form_Main
 
     End Sub
 
-    Private Sub Form1_Closing(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Closing
-        Try
-            server.IsListening = False
-            server.Server.Stop()
-        Catch ex As Exception
-
-        End Try
-
-    End Sub
-
     Private Sub NotifyIcon1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.DoubleClick
         Me.Show()
         Me.WindowState = FormWindowState.Normal

@@ -67,18 +67,20 @@ Public Class JobsTest
         Return Wait(Function() UI(Function() If(Forms.Form_auth.Visible, Forms.Form_auth, Nothing)))
     End Function
 
+    Private Sub ShowFromTray()
+        Act(Sub() GetType(Form_Main).GetMethod("NotifyIcon1_MouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, {Nothing, Nothing}))
+    End Sub
+
+    'A click on the tray menu's item, as the menu reports it
+    Private Sub ClickTray(ByVal item As Integer)
+        GetType(ToolStrip).GetMethod("OnItemClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main.menupopup, {New ToolStripItemClickedEventArgs(main.menupopup.Items(item))})
+    End Sub
+
     <Test, Order(0)> Public Sub StartsInTrayListeningOnConfiguredPort()
         Assert.AreEqual("8888", IO.File.ReadAllText("config.ss"))
         Assert.AreEqual("ZALROBEX v1.9", main.Text)
         Assert.IsFalse(main.Visible)
         Assert.IsTrue(main.SocketON())
-    End Sub
-
-    <Test, Order(1)> Public Sub SessionLockFreesPortAndUnlockListensAgain()
-        Act(Sub() main.session_StateChanged(Nothing, New SessionSwitchEventArgs(SessionSwitchReason.SessionLock)))
-        Wait(Function() Not main.SocketON())
-        Act(Sub() main.session_StateChanged(Nothing, New SessionSwitchEventArgs(SessionSwitchReason.SessionUnlock)))
-        Wait(Function() main.SocketON())
     End Sub
 
     <Test, Order(2)> Public Sub AuthDialogAnswersWithHashedPasswordAndSavesIt()
@@ -117,5 +119,67 @@ Public Class JobsTest
         Assert.IsTrue(auth.Visible)
         Act(Sub() auth.btn_cancelar.PerformClick())
         Assert.AreEqual("||CANCEL", Answer(first))
+    End Sub
+
+    <Test, Order(5)> Public Sub AnswerShowsAlertForItsSecondsAndListedCodesToo()
+        Send("answer|x|1|Impressão liberada")
+        Dim alerts As Form_Alerts = Wait(Function() UI(Function() If(Forms.Form_Alerts.Visible AndAlso Forms.Form_Alerts.TextBox1.Text = "Impressão liberada", Forms.Form_Alerts, Nothing)))
+        Wait(Function() Not alerts.Visible, 3)
+        Act(Sub() main.retornarMSG("404", "Não encontrada"))
+        Assert.IsTrue(alerts.Visible)
+        Wait(Function() Not alerts.Visible, 3)
+        Act(Sub() main.retornarMSG("123", "Outra"))
+        Assert.IsFalse(alerts.Visible)
+        Assert.AreEqual("Não encontrada", alerts.TextBox1.Text)
+    End Sub
+
+    <Test, Order(6)> Public Sub SavedCredentialsAnswerWithoutDialogUntilCleared()
+        Act(Sub() main.AlterarSenhaToolStripMenuItem.PerformClick())
+        Dim credentials As Credentials_Form = Wait(Function() UI(Function() If(Forms.Credentials_Form.Visible, Forms.Credentials_Form, Nothing)))
+        Act(Sub()
+                credentials.txt_user.Text = "bia"
+                credentials.txt_pass.Text = "abc"
+                credentials.btn_salvar.PerformClick()
+            End Sub)
+        Assert.AreEqual("bia|{md5}kAFQmDzST7DWlj99KOF/cg==|OK", Answer(Ask()))
+        ShowFromTray()
+        For Each clear As MethodInvoker In {Sub() main.btn_limpar.PerformClick(), Sub() main.LimparSenhaToolStripMenuItem.PerformClick(), Sub() ClickTray(1)}
+            Act(Sub() main.saved_USER = "bia")
+            Act(clear)
+            Assert.AreEqual("", main.saved_USER)
+        Next
+        Dim requester = Ask()
+        Dim auth = Dialog()
+        Act(Sub() auth.btn_cancelar.PerformClick())
+        Assert.AreEqual("||CANCEL", Answer(requester))
+    End Sub
+
+    <Test, Order(7)> Public Sub SessionLockFreesPortAndUnlockListensAgain()
+        Act(Sub() main.session_StateChanged(Nothing, New SessionSwitchEventArgs(SessionSwitchReason.SessionLock)))
+        Assert.Throws(Of SocketException)(Sub() Send("answer|x|1|Bloqueado"))
+        Act(Sub() main.session_StateChanged(Nothing, New SessionSwitchEventArgs(SessionSwitchReason.SessionUnlock)))
+        Send("answer|x|1|Desbloqueado")
+        Wait(Function() UI(Function() Forms.Form_Alerts.TextBox1.Text = "Desbloqueado"))
+    End Sub
+
+    <Test, Order(8)> Public Sub TrayShowsWindowHidesItStillListeningAndTellsVersion()
+        ShowFromTray()
+        Assert.IsTrue(main.Visible)
+        Assert.AreEqual(New Drawing.Point(Screen.PrimaryScreen.Bounds.Width - main.Width, Screen.PrimaryScreen.Bounds.Height - main.Height - 45), main.Location)
+        Act(Sub() main.Close())
+        Wait(Function() Not main.Visible)
+        StringAssert.Contains("ainda está sendo executado", main.NotifyIcon1.BalloonTipText)
+        Send("answer|x|1|Na bandeja")
+        Wait(Function() UI(Function() Forms.Form_Alerts.TextBox1.Text = "Na bandeja"))
+        main.BeginInvoke(New MethodInvoker(Sub() ClickTray(2)))
+        Dim box As Form = Wait(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm"))
+        StringAssert.EndsWith("Versão: 1.9", box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+        Act(Sub() box.Close())
+    End Sub
+
+    <Test, Order(9)> Public Sub SairEndsProgramAndFreesPort()
+        Act(Sub() ClickTray(0))
+        Assert.IsTrue(program.Join(10000))
+        Assert.Throws(Of SocketException)(Sub() Send("answer|x|1|Fechado"))
     End Sub
 End Class
