@@ -18,7 +18,7 @@ Public Class JobsTest
         Wait(Function() main._session)
     End Sub
 
-    Private Function Wait(ByVal f As Func(Of Object), Optional ByVal seconds As Integer = 10) As Object
+    Friend Shared Function Wait(ByVal f As Func(Of Object), Optional ByVal seconds As Integer = 10) As Object
         Dim limit = Now.AddSeconds(seconds)
         Do
             Dim r = f()
