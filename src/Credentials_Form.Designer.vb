@@ -28,6 +28,7 @@ Partial Class Credentials_Form
         '
         'Label1
         '
+        Me.Label1.AutoSize = True
         Me.Label1.Location = New System.Drawing.Point(12, 15)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(60, 13)
@@ -35,6 +36,7 @@ Partial Class Credentials_Form
         '
         'Label2
         '
+        Me.Label2.AutoSize = True
         Me.Label2.Location = New System.Drawing.Point(12, 41)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(60, 13)
@@ -65,6 +67,8 @@ Partial Class Credentials_Form
         '
         'Credentials_Form
         '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.AcceptButton = Me.btn_salvar
         Me.ClientSize = New System.Drawing.Size(284, 96)
         Me.Controls.Add(Me.Label1)

@@ -33,6 +33,7 @@ Partial Class Form_auth
         '
         'Label1
         '
+        Me.Label1.AutoSize = True
         Me.Label1.Location = New System.Drawing.Point(12, 15)
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(60, 13)
@@ -40,6 +41,7 @@ Partial Class Form_auth
         '
         'Label2
         '
+        Me.Label2.AutoSize = True
         Me.Label2.Location = New System.Drawing.Point(12, 41)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(60, 13)
@@ -47,6 +49,7 @@ Partial Class Form_auth
         '
         'lbl_tempo
         '
+        Me.lbl_tempo.AutoSize = True
         Me.lbl_tempo.Location = New System.Drawing.Point(230, 66)
         Me.lbl_tempo.Name = "lbl_tempo"
         Me.lbl_tempo.Size = New System.Drawing.Size(42, 13)
@@ -96,8 +99,10 @@ Partial Class Form_auth
         '
         'Form_auth
         '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.AcceptButton = Me.btn_enviar
-        Me.ClientSize = New System.Drawing.Size(284, 123)
+        Me.ClientSize = New System.Drawing.Size(284, 130)
         Me.ControlBox = False
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.Label2)
