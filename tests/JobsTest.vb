@@ -83,7 +83,7 @@ Public Class JobsTest
         Assert.IsTrue(main.SocketON())
     End Sub
 
-    <Test, Order(2)> Public Sub AuthDialogAnswersWithHashedPasswordAndSavesIt()
+    <Test, Order(1)> Public Sub AuthDialogAnswersWithHashedPasswordAndSavesIt()
         Dim requester = Ask(60)
         Dim auth = Dialog()
         Wait(Function() UI(Function() auth.lbl_tempo.Text = "[54s]"))
@@ -100,7 +100,7 @@ Public Class JobsTest
         Act(Sub() Forms.Credentials_Form.limparcred())
     End Sub
 
-    <Test, Order(3)> Public Sub CancelAndCountdownAnswerCancel()
+    <Test, Order(2)> Public Sub CancelAndCountdownAnswerCancel()
         Dim requester = Ask()
         Dim auth = Dialog()
         Act(Sub() auth.btn_cancelar.PerformClick())
@@ -111,7 +111,7 @@ Public Class JobsTest
         Assert.IsFalse(auth.Visible)
     End Sub
 
-    <Test, Order(4)> Public Sub SecondAuthWhileDialogOpenIsCancelledWithAlert()
+    <Test, Order(3)> Public Sub SecondAuthWhileDialogOpenIsCancelledWithAlert()
         Dim first = Ask()
         Dim auth = Dialog()
         Assert.AreEqual("||CANCEL", Answer(Ask()))
@@ -121,7 +121,7 @@ Public Class JobsTest
         Assert.AreEqual("||CANCEL", Answer(first))
     End Sub
 
-    <Test, Order(5)> Public Sub AnswerShowsAlertForItsSecondsAndListedCodesToo()
+    <Test, Order(4)> Public Sub AnswerShowsAlertForItsSecondsAndListedCodesToo()
         Send("answer|x|1|Impressão liberada")
         Dim alerts As Form_Alerts = Wait(Function() UI(Function() If(Forms.Form_Alerts.Visible AndAlso Forms.Form_Alerts.TextBox1.Text = "Impressão liberada", Forms.Form_Alerts, Nothing)))
         Wait(Function() Not alerts.Visible, 3)
@@ -133,7 +133,7 @@ Public Class JobsTest
         Assert.AreEqual("Não encontrada", alerts.TextBox1.Text)
     End Sub
 
-    <Test, Order(6)> Public Sub SavedCredentialsAnswerWithoutDialogUntilCleared()
+    <Test, Order(5)> Public Sub SavedCredentialsAnswerWithoutDialogUntilCleared()
         Act(Sub() main.AlterarSenhaToolStripMenuItem.PerformClick())
         Dim credentials As Credentials_Form = Wait(Function() UI(Function() If(Forms.Credentials_Form.Visible, Forms.Credentials_Form, Nothing)))
         Act(Sub()
@@ -154,7 +154,7 @@ Public Class JobsTest
         Assert.AreEqual("||CANCEL", Answer(requester))
     End Sub
 
-    <Test, Order(7)> Public Sub SessionLockFreesPortAndUnlockListensAgain()
+    <Test, Order(6)> Public Sub SessionLockFreesPortAndUnlockListensAgain()
         Act(Sub() main.session_StateChanged(Nothing, New SessionSwitchEventArgs(SessionSwitchReason.SessionLock)))
         Assert.Throws(Of SocketException)(Sub() Send("answer|x|1|Bloqueado"))
         Act(Sub() main.session_StateChanged(Nothing, New SessionSwitchEventArgs(SessionSwitchReason.SessionUnlock)))
@@ -162,7 +162,7 @@ Public Class JobsTest
         Wait(Function() UI(Function() Forms.Form_Alerts.TextBox1.Text = "Desbloqueado"))
     End Sub
 
-    <Test, Order(8)> Public Sub TrayShowsWindowHidesItStillListeningAndTellsVersion()
+    <Test, Order(7)> Public Sub TrayShowsWindowHidesItStillListeningAndTellsVersion()
         ShowFromTray()
         Assert.IsTrue(main.Visible)
         Assert.AreEqual(New Drawing.Point(Screen.PrimaryScreen.Bounds.Width - main.Width, Screen.PrimaryScreen.Bounds.Height - main.Height - 45), main.Location)
@@ -177,7 +177,7 @@ Public Class JobsTest
         Act(Sub() box.Close())
     End Sub
 
-    <Test, Order(9)> Public Sub SairEndsProgramAndFreesPort()
+    <Test, Order(8)> Public Sub SairEndsProgramAndFreesPort()
         Act(Sub() ClickTray(0))
         Assert.IsTrue(program.Join(10000))
         Assert.Throws(Of SocketException)(Sub() Send("answer|x|1|Fechado"))
