@@ -21,6 +21,7 @@ Public Class UpdateTest
         File.WriteAllText(Path.Combine(run, "ZALROBEX.exe.config"), File.ReadAllText(Path.Combine(here, "ZALROBEX.exe.config")).Replace("https://updates.example", "http://127.0.0.1:" & port))
         File.WriteAllText(Path.Combine(run, "config.ss"), FreePort().ToString())
         Dim server = Process.Start("sh", String.Join(" ", Path.Combine(here, "../../../../stubs/update-server.sh"), "2.0", Path.Combine(here, "updater.exe"), port, run & ".www"))
+        Dim program As Process = Nothing
         Try
             JobsTest.Wait(Function()
                               Try
@@ -29,11 +30,12 @@ Public Class UpdateTest
                                   Return False
                               End Try
                           End Function)
-            Dim program = Process.Start(New ProcessStartInfo("mono", "ZALROBEX.exe") With {.WorkingDirectory = run, .UseShellExecute = False})
+            program = Process.Start(New ProcessStartInfo("mono", "ZALROBEX.exe") With {.WorkingDirectory = run, .UseShellExecute = False})
             Assert.IsTrue(program.WaitForExit(30000), "ZALROBEX did not end")
             JobsTest.Wait(Function() File.Exists(Path.Combine(run, "updater.log")))
         Finally
             server.Kill()
+            If program IsNot Nothing AndAlso Not program.HasExited Then program.Kill()
         End Try
     End Sub
 End Class
