@@ -191,6 +191,17 @@ Public Class Form_Main
 
     End Sub
 
+    Private Sub Form1_Closing(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Closing
+        If Fechar = False Then Exit Sub 'FormClosing sends the window to the tray, still listening
+        Try
+            server.IsListening = False
+            server.Server.Stop()
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
     Private Sub NotifyIcon1_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.DoubleClick
         Me.Show()
         Me.WindowState = FormWindowState.Normal
@@ -328,12 +339,10 @@ Public Class Form_Main
             'Instancia um servidor
             Try
                 server = New tcpControl()
-
+                AddHandler server.MessageReceived, AddressOf OnLineReceived
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             End Try
-
-            AddHandler server.MessageReceived, AddressOf OnLineReceived
         Else
             server.IsListening = False
             server.Server.Stop()
@@ -347,7 +356,7 @@ Public Class Form_Main
         Dim active As IPEndPoint() = ipGP.GetActiveTcpListeners()
 
         For Each aliveSOCKERT As IPEndPoint In active
-            If (aliveSOCKERT.Port = server.ServerPort) Then
+            If (server IsNot Nothing AndAlso aliveSOCKERT.Port = server.ServerPort) Then
                 openSOCKET = True
             End If
         Next

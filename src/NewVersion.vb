@@ -12,7 +12,7 @@ Public Class NewVersion
             Process.Start(My.Computer.FileSystem.CurrentDirectory() + "\updater.exe")
             Form_Main.Sair()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
         Return False
     End Function

@@ -19,6 +19,7 @@ Public Class tcpControl 'class name
                     Client = Server.AcceptTcpClient
                     ClientData = New System.IO.StreamReader(Client.GetStream)
                     RaiseEvent MessageReceived(Me, ClientData.ReadLine)
+                    Client.Close()
                 Catch ex As Exception
                     MessageBox.Show(ex.Message)
                 End Try
@@ -41,6 +42,7 @@ Public Class tcpControl 'class name
             ConnThread = New System.Threading.Thread(New System.Threading.ThreadStart(AddressOf Listening))
             ConnThread.Start()
         Catch ex As Exception
+            Throw 'ouvir tells the user
         End Try
     End Sub
 

@@ -12,9 +12,13 @@ Public Class JobsTest
 
     <OneTimeSetUp> Public Sub Start()
         Environment.CurrentDirectory = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName())).FullName
+        IO.File.WriteAllText("config.ss", "88888") 'a mistyped port is told, and the start goes on once config.ss is gone
         program = New Thread(Sub() GetType(Form_Main).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}))
         program.Start()
         main = Wait(Function() Application.OpenForms.OfType(Of Form_Main).FirstOrDefault())
+        Dim box = ShownMessage()
+        IO.File.Delete("config.ss")
+        Act(Sub() box.Close())
         Wait(Function() main._session)
     End Sub
 
@@ -36,6 +40,10 @@ Public Class JobsTest
     Private Sub Act(ByVal a As MethodInvoker)
         main.Invoke(a)
     End Sub
+
+    Private Function ShownMessage() As Form
+        Return Wait(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = "MessageBoxForm"))
+    End Function
 
     Private Function Forms() As Global.ZALROBEX.My.MyProject.MyForms
         Return UI(Function() Global.ZALROBEX.My.MyProject.Forms)
@@ -67,8 +75,12 @@ Public Class JobsTest
         Return Wait(Function() UI(Function() If(Forms.Form_auth.Visible, Forms.Form_auth, Nothing)))
     End Function
 
+    'Openbox may iconify the window it maps again after the form asked for Normal, and the form then hides: the user double-clicks again
     Private Sub ShowFromTray()
-        Act(Sub() GetType(Form_Main).GetMethod("NotifyIcon1_MouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, {Nothing, Nothing}))
+        Do
+            Act(Sub() GetType(Form_Main).GetMethod("NotifyIcon1_MouseDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, {Nothing, Nothing}))
+            Thread.Sleep(500)
+        Loop Until UI(Function() main.Visible)
     End Sub
 
     'A click on the tray menu's item, as the menu reports it
@@ -154,10 +166,17 @@ Public Class JobsTest
         Assert.AreEqual("||CANCEL", Answer(requester))
     End Sub
 
-    <Test, Order(6)> Public Sub SessionLockFreesPortAndUnlockListensAgain()
+    <Test, Order(6)> Public Sub SessionLockFreesPortAndUnlockListensAgainOrTellsWhyNot()
+        Dim unlock As MethodInvoker = Sub() main.session_StateChanged(Nothing, New SessionSwitchEventArgs(SessionSwitchReason.SessionUnlock))
         Act(Sub() main.session_StateChanged(Nothing, New SessionSwitchEventArgs(SessionSwitchReason.SessionLock)))
         Assert.Throws(Of SocketException)(Sub() Send("answer|x|1|Bloqueado"))
-        Act(Sub() main.session_StateChanged(Nothing, New SessionSwitchEventArgs(SessionSwitchReason.SessionUnlock)))
+        Dim other As New TcpListener(IPAddress.Any, 8888) 'another session's copy holds the port
+        other.Start()
+        main.BeginInvoke(unlock)
+        Dim box = ShownMessage()
+        other.Stop()
+        Act(Sub() box.Close())
+        Act(unlock)
         Send("answer|x|1|Desbloqueado")
         Wait(Function() UI(Function() Forms.Form_Alerts.TextBox1.Text = "Desbloqueado"))
     End Sub
@@ -172,7 +191,7 @@ Public Class JobsTest
         Send("answer|x|1|Na bandeja")
         Wait(Function() UI(Function() Forms.Form_Alerts.TextBox1.Text = "Na bandeja"))
         main.BeginInvoke(New MethodInvoker(Sub() ClickTray(2)))
-        Dim box As Form = Wait(Function() Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm"))
+        Dim box = ShownMessage()
         StringAssert.EndsWith("Versão: 1.9", box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
         Act(Sub() box.Close())
     End Sub
