@@ -255,7 +255,7 @@ Public Class Form_Main
         ContextMenuStrip1.Hide()
     End Sub
 
-    Private Sub NotifyIcon1_MouseDoubleClick_1(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseClick
+    Private Sub NotifyIcon1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseClick
         If ContextMenuStrip1.Visible = True Then
             ContextMenuStrip1.Hide()
         Else
@@ -263,7 +263,7 @@ Public Class Form_Main
         End If
     End Sub
 
-    Private Sub MenuPopSair(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ContextMenuStrip1.ItemClicked
+    Private Sub MenuPop_ItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles ContextMenuStrip1.ItemClicked
         If e.ClickedItem Is ContextMenuStrip1.Items(0) Then
             Fechar = True
             Me.Close()
@@ -280,7 +280,7 @@ Public Class Form_Main
 
 #End Region
 #Region "Visibility Shortcut"
-    Private Sub IF_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+    Private Sub Form1_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Select Case e.CloseReason
             Case CloseReason.WindowsShutDown 'O sistema tem intenção de ser encerrado (Shutdown, Logoff ou Restart), então permite o SO encerrá-lo
                 'Não adianta nada ficar no Minimizado para depois ser encerrado forçadamente
@@ -355,8 +355,8 @@ Public Class Form_Main
         Dim ipGP As System.Net.NetworkInformation.IPGlobalProperties = System.Net.NetworkInformation.IPGlobalProperties.GetIPGlobalProperties()
         Dim active As IPEndPoint() = ipGP.GetActiveTcpListeners()
 
-        For Each aliveSOCKERT As IPEndPoint In active
-            If (server IsNot Nothing AndAlso aliveSOCKERT.Port = server.ServerPort) Then
+        For Each aliveSOCKET As IPEndPoint In active
+            If (server IsNot Nothing AndAlso aliveSOCKET.Port = server.ServerPort) Then
                 openSOCKET = True
             End If
         Next
