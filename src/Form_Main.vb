@@ -6,13 +6,13 @@ Public Class Form_Main
 
     Public _session As WindowsSession
     Public THISVERSION = "1.9"
-    Private NEWVERSIONGET As String '
+    Private NEWVERSIONGET As String
     Private server As tcpControl
     Public encriptar As New SSCryptor
     Public saved_USER
     Public saved_PASS
 
-    Public Client As TcpClientControl 'cdd TCP
+    Public Client As TcpClientControl
 
     Public ClientIP = ""
     Public ClientPort As Integer = 0
@@ -26,7 +26,7 @@ Public Class Form_Main
 #Region "Functions"
     Private Sub sendmessage(ByVal opcao As String)
         Try
-            Client = New TcpClientControl(ClientIP, ClientPort) 'cdd TCP
+            Client = New TcpClientControl(ClientIP, ClientPort)
             If opcao = "CANCEL" Then
                 Client.send("||CANCEL")
             ElseIf opcao = "SEND" Then

@@ -1,6 +1,6 @@
 Imports System.Net.Sockets
 
-Public Class tcpControl 'class name
+Public Class tcpControl
     Public Event MessageReceived(ByVal sender As tcpControl, ByVal Data As String)
     Public ConfigFile = My.Computer.FileSystem.CurrentDirectory + "\config.ss"
     Public ServerIP As System.Net.IPAddress = System.Net.IPAddress.Parse("0")
