@@ -50,9 +50,9 @@ Public Class Form_Main
 #Region "ON LOAD"
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        NotifyIcon1.BalloonTipText = "Exemplo - Universal Printer v" & THISVERSION.ToString
-        NotifyIcon1.Text = "Exemplo - Universal Printer v" & THISVERSION.ToString
-        Me.Text = "ZALROBEX v" & THISVERSION.ToString
+        NotifyIcon1.BalloonTipText = "Exemplo - Universal Printer v" & THISVERSION
+        NotifyIcon1.Text = "Exemplo - Universal Printer v" & THISVERSION
+        Me.Text = "ZALROBEX v" & THISVERSION
 
         ouvir(True)
 
@@ -274,7 +274,7 @@ Public Class Form_Main
         End If
 
         If e.ClickedItem Is ContextMenuStrip1.Items(2) Then
-            MsgBox("Software desenvolvido pela Equipe de TI, Instituto Exemplo - Campus Central." & vbNewLine & "Versão: " & THISVERSION.ToString)
+            MsgBox("Software desenvolvido pela Equipe de TI, Instituto Exemplo - Campus Central." & vbNewLine & "Versão: " & THISVERSION)
         End If
     End Sub
 
@@ -300,8 +300,8 @@ Public Class Form_Main
         Dim janelaLocation As New Point
         ' trazer ao topo
         'reposicionando
-        janelaLocation.X = Val(My.Computer.Screen.Bounds.Size.Width - Size.Width)
-        janelaLocation.Y = Val(My.Computer.Screen.Bounds.Size.Height - Val(Size.Height + 45))
+        janelaLocation.X = My.Computer.Screen.Bounds.Size.Width - Size.Width
+        janelaLocation.Y = My.Computer.Screen.Bounds.Size.Height - (Size.Height + 45)
         Location = janelaLocation
         Me.BringToFront()
         Me.TopMost = True

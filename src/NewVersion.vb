@@ -20,8 +20,8 @@ Public Class NewVersion
         Timer1.Start()
         If Form_auth.Visible Then
             Dim formlocate As Point = Nothing
-            formlocate.X = Val(My.Computer.Screen.Bounds.Size.Width - Me.Size.Width)
-            formlocate.Y = (Form_auth.Location.Y - Val(Me.Size.Height + 2))
+            formlocate.X = My.Computer.Screen.Bounds.Size.Width - Me.Size.Width
+            formlocate.Y = (Form_auth.Location.Y - (Me.Size.Height + 2))
 
             Me.Location = formlocate
             Me.BringToFront()
@@ -30,8 +30,8 @@ Public Class NewVersion
         Else
             If Form_Main.WindowState <> FormWindowState.Minimized Then
                 Dim formlocate As Point = Nothing
-                formlocate.X = Val(My.Computer.Screen.Bounds.Size.Width - Me.Size.Width)
-                formlocate.Y = (Form_Main.Location.Y - Val(Me.Size.Height + 2))
+                formlocate.X = My.Computer.Screen.Bounds.Size.Width - Me.Size.Width
+                formlocate.Y = (Form_Main.Location.Y - (Me.Size.Height + 2))
 
                 Me.Location = formlocate
                 Me.BringToFront()
@@ -39,8 +39,8 @@ Public Class NewVersion
                 My.Computer.Audio.PlaySystemSound(System.Media.SystemSounds.Exclamation)
             Else
                 Dim formlocate As Point = Nothing
-                formlocate.X = Val(My.Computer.Screen.Bounds.Size.Width - Me.Size.Width)
-                formlocate.Y = Val(My.Computer.Screen.Bounds.Size.Height - (Val((Me.Size.Height + 45))))
+                formlocate.X = My.Computer.Screen.Bounds.Size.Width - Me.Size.Width
+                formlocate.Y = My.Computer.Screen.Bounds.Size.Height - (Me.Size.Height + 45)
 
                 Me.Location = formlocate
                 Me.BringToFront()

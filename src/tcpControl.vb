@@ -3,7 +3,7 @@ Imports System.Net.Sockets
 Public Class tcpControl
     Public Event MessageReceived(ByVal sender As tcpControl, ByVal Data As String)
     Public ConfigFile = My.Computer.FileSystem.CurrentDirectory + "\config.ss"
-    Public ServerIP As System.Net.IPAddress = System.Net.IPAddress.Parse("0")
+    Public ServerIP As System.Net.IPAddress = System.Net.IPAddress.Any
     Public ServerPort As Integer
     Public Server As System.Net.Sockets.TcpListener
     Private ConnThread As System.Threading.Thread
